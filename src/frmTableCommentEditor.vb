@@ -39,6 +39,9 @@ Public Class frmTableCommentEditor
         'データベース名表示
         Me.lblConnectString.Text = f_strViewConnectString
 
+        '抽出条件入力欄の幅を保持(Mono は文字列に合わせて幅 0 にする)
+        Me.txtWhere.TextBox.MinimumSize = New Size(200, 0)
+
         'テーブル一覧取得
         mfnc_blnGetTables()
 
@@ -79,11 +82,11 @@ Public Class frmTableCommentEditor
                                           objDataTable.Rows(i)(17).ToString)
             Next
 
+            'ユーザーによる行追加禁止(Mono ではバインド前に設定しないと自動サイズ調整で例外になる)
+            DataGridView1.AllowUserToAddRows = False
+
             'View用データテーブルをソースとして設定
             DataGridView1.DataSource = objDataTableView
-
-            'ユーザーによる行追加禁止
-            DataGridView1.AllowUserToAddRows = False
 
             'ユーザーによる行削除禁止
             DataGridView1.AllowUserToDeleteRows = False
@@ -205,9 +208,8 @@ Public Class frmTableCommentEditor
 
                 If mfnc_blnCommentEdit() Then
                     ' After a save the grid is rebuilt from the database, so it shows the stored
-                    ' comment.
-                    If (mfnc_blnGetTables() = False) Then
-                    End If
+                    ' comment. 編集終了処理の途中で列を作り直さないよう、再取得は後で行う。
+                    Me.BeginInvoke(New MethodInvoker(Sub() mfnc_blnGetTables()))
                 Else
                     'メッセージ設定
                     strMessage = "コメントの付加に失敗しました。"
