@@ -65,4 +65,21 @@ Public Class frmFiledCommentEditorTests
         Assert.AreEqual(gfnc_strCreateTable("coldef_twin").Replace("coldef_twin", "coldef"), gfnc_strCreateTable("coldef"))
     End Sub
 
+    <Test>
+    Public Sub CommentEdit_UnchangedWritesNothing_FailureShowsMessage()
+        gsub_Execute(String.Format(mcst_strCustomer, "customer", "氏名", "", ""))
+        f_strTableName = "customer"
+
+        Using objEditor As New frmFiledCommentEditor
+            objEditor.Show()
+            '変更なしで編集を終えた場合は書き込まない(画面の表示より新しいコメントが残る)
+            gsub_Execute("ALTER TABLE customer MODIFY name VARCHAR(50) NOT NULL DEFAULT '' COMMENT '別の画面で変更'")
+            gsub_EditCell(objEditor.DataGridView1, 1, "氏名")
+            StringAssert.Contains("COMMENT '別の画面で変更'", gfnc_strCreateTable("customer"))
+
+            gsub_Execute("DROP TABLE customer")
+            Assert.AreEqual("Comment Editor for MySQL", gfnc_strModal(Sub() gsub_EditCell(objEditor.DataGridView1, 1, "お名前")))
+        End Using
+    End Sub
+
 End Class
