@@ -29,12 +29,10 @@ Module TestHelper
     End Sub
 
     ''' <summary>
-    ''' テスト用の接続で検索し、1行目1列目(無い場合は Nothing)を返す
+    ''' テスト用の接続で検索し、1行目1列目を返す
     ''' </summary>
     Public Function gfnc_objScalar(ByVal strSQL As String, ByVal ParamArray objParameters() As Object) As Object
-        Dim objDataTable As DataTable = New OdbcController(gcst_strConnectString, False).gfnc_objDataTable(strSQL, objParameters)
-        If objDataTable.Rows.Count = 0 Then Return Nothing
-        Return objDataTable.Rows(0)(0)
+        Return New OdbcController(gcst_strConnectString, False).gfnc_objDataTable(strSQL, objParameters).Rows(0)(0)
     End Function
 
     ''' <summary>
