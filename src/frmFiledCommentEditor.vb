@@ -147,7 +147,7 @@ Public Class frmFiledCommentEditor
         Try
             If f_objOdbcConnector.gfnc_blnBeginTransaction Then
                 '登録実行
-                blnResult = f_objOdbcConnector.gnfc_blnExecute(Me.mfnc_sqlCommentEdit(intRow))
+                blnResult = f_objOdbcConnector.gfnc_blnExecute(Me.mfnc_sqlCommentEdit(intRow))
             End If
 
             If f_objOdbcConnector.gfnc_blnEndTransaction(blnResult) = False Then blnResult = False

@@ -237,7 +237,7 @@ Public Class frmTableCommentEditor
             If blnTransaction = True Then
 
                 '登録実行
-                blnResult = f_objOdbcConnector.gnfc_blnExecute(Me.mfnc_sqlCommentEdit)
+                blnResult = f_objOdbcConnector.gfnc_blnExecute(Me.mfnc_sqlCommentEdit)
 
             End If
 

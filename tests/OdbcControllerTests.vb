@@ -11,12 +11,12 @@ Public Class OdbcControllerTests
         Dim objConnector As New OdbcController(gcst_strConnectString, False)
 
         Assert.IsTrue(objConnector.gfnc_blnBeginTransaction())
-        Assert.IsTrue(objConnector.gnfc_blnExecute("INSERT INTO tx_test VALUES (1)"))
+        Assert.IsTrue(objConnector.gfnc_blnExecute("INSERT INTO tx_test VALUES (1)"))
         Assert.IsTrue(objConnector.gfnc_blnEndTransaction(False))
         Assert.AreEqual(0, CInt(gfnc_objScalar("SELECT COUNT(*) FROM tx_test")))
 
         Assert.IsTrue(objConnector.gfnc_blnBeginTransaction())
-        Assert.IsTrue(objConnector.gnfc_blnExecute("INSERT INTO tx_test VALUES (2)"))
+        Assert.IsTrue(objConnector.gfnc_blnExecute("INSERT INTO tx_test VALUES (2)"))
         Assert.IsTrue(objConnector.gfnc_blnEndTransaction(True))
         Assert.AreEqual(2, CInt(gfnc_objScalar("SELECT SUM(id) FROM tx_test")))
 

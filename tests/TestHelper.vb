@@ -15,7 +15,7 @@ Module TestHelper
     Public Sub gsub_Execute(ByVal ParamArray strSQLs() As String)
         Dim objConnector As New OdbcController(gcst_strConnectString, False)
         For Each strSQL As String In strSQLs
-            Assert.IsTrue(objConnector.gnfc_blnExecute(strSQL), strSQL)
+            Assert.IsTrue(objConnector.gfnc_blnExecute(strSQL), strSQL)
         Next
     End Sub
 

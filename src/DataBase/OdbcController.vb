@@ -61,7 +61,7 @@ Namespace DataBase
         ''' </summary>
         ''' <param name="strSQL">SQL文</param>
         ''' <returns>True(成功)/False(失敗)</returns>
-        Public Function gnfc_blnExecute(ByVal strSQL As String) As Boolean
+        Public Function gfnc_blnExecute(ByVal strSQL As String) As Boolean
 
             Try
                 mfnc_Open()
