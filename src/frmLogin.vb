@@ -44,7 +44,7 @@ Public Class frmLogin
         '旧frmUserIDInput　ログインのFunction cmd_log_click() As Integer から変換
 
         Dim strDriver As String = "Driver={mySQL ODBC 5.1 Driver};Server=[SRV];Port=3306;Option=131072;Stmt=SET CHARACTER SET SJIS;Database=[DBN];Uid=[UID];Pwd=[PWD];"
-        Dim strGetValue As String = ""
+        Dim strMessage As String = ""
         Dim strConnectString As String = ""
 
         '接続文字生成
@@ -77,9 +77,9 @@ Public Class frmLogin
             'フォームを閉じる
             Me.Close()
         Else
-            strGetValue = "データベースへの接続に失敗しました。" & vbNewLine &
+            strMessage = "データベースへの接続に失敗しました。" & vbNewLine &
                         "指定した接続情報を確認してください"
-            MsgBox(strGetValue, MsgBoxStyle.Exclamation, "Comment Editor for MySQL")
+            MsgBox(strMessage, MsgBoxStyle.Exclamation, "Comment Editor for MySQL")
         End If
         
 
