@@ -13,7 +13,6 @@ Public Class frmTableCommentEditor
 
         'SQL文格納
         Dim strSQL As String = ""
-        Dim strCons As String = ""
 
         strSQL = strSQL & "SHOW TABLE STATUS" & vbNewLine
 
