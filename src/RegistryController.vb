@@ -44,6 +44,9 @@ Public Class RegistryController
 
     End Function
 
+    ''' <summary>
+    ''' ルートキー取得
+    ''' </summary>
     Private Function mfnc_objRootKey(ByVal blnLocalMachine As Boolean) As RegistryKey
         If blnLocalMachine Then Return Registry.LocalMachine
         Return Registry.CurrentUser

@@ -21,13 +21,13 @@ Namespace DataBase
         ''' <param name="blnOpen">True:すぐに接続する / False:最初の問合せ時に接続する</param>
         Public Sub New(ByVal strConnectString As String, ByVal blnOpen As Boolean)
             m_objConnection = New OdbcConnection(strConnectString)
-            If blnOpen Then mfnc_Open()
+            If blnOpen Then msub_Open()
         End Sub
 
         ''' <summary>
         ''' 未接続なら接続する
         ''' </summary>
-        Private Sub mfnc_Open()
+        Private Sub msub_Open()
             If m_objConnection.State <> ConnectionState.Open Then m_objConnection.Open()
         End Sub
 
@@ -42,7 +42,7 @@ Namespace DataBase
             Dim objDataTable As New DataTable
 
             Try
-                mfnc_Open()
+                msub_Open()
                 Using objCommand As OdbcCommand = mfnc_objCommand(strSQL, objParameters)
                     Using objAdapter As New OdbcDataAdapter(objCommand)
                         objAdapter.Fill(objDataTable)
@@ -64,7 +64,7 @@ Namespace DataBase
         Public Function gfnc_blnExecute(ByVal strSQL As String) As Boolean
 
             Try
-                mfnc_Open()
+                msub_Open()
                 Using objCommand As OdbcCommand = mfnc_objCommand(strSQL, New Object() {})
                     objCommand.ExecuteNonQuery()
                 End Using
@@ -83,7 +83,7 @@ Namespace DataBase
         Public Function gfnc_blnBeginTransaction() As Boolean
 
             Try
-                mfnc_Open()
+                msub_Open()
                 m_objTransaction = m_objConnection.BeginTransaction()
             Catch ex As Exception
                 m_objTransaction = Nothing
